@@ -23,12 +23,6 @@ Public Module AspNetMaker9_Travel_System_Centralized
 		Next
 	End Sub
 
-	Public Function ew_Connection() As Mono.Data.Sqlite.SqliteConnection
-		Dim conn As New Mono.Data.Sqlite.SqliteConnection(Configuration.ConfigurationManager.ConnectionStrings("DB").ConnectionString)
-		conn.Open()
-		Return conn
-	End Function
-
 	' HTML attributes, written as name="value" pairs
 	Public Class cAttributes
 		Inherits Dictionary(Of String, String)

@@ -114,7 +114,9 @@ Public Class cClientContactType_list
 	' permission
 	Public Function LoadRecordset() As DbDataReader
 		If Not Page.Security.CanList Then Return Nothing
-		Dim cmd As DbCommand = ew_Connection().CreateCommand()
+		Dim conn As New Mono.Data.Sqlite.SqliteConnection(Configuration.ConfigurationManager.ConnectionStrings("DB").ConnectionString)
+		conn.Open()
+		Dim cmd As DbCommand = conn.CreateCommand()
 		cmd.CommandText = "SELECT COUNT(*) FROM ClientContactType"
 		TotalRecs = Convert.ToInt32(cmd.ExecuteScalar())
 		cmd.CommandText = "SELECT * FROM ClientContactType"
