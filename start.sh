@@ -5,7 +5,7 @@ set -e
 cd "$(dirname "$0")"
 SITE=$(realpath "${SITE:-src}")
 PORT=${PORT:-8080}
-dotnet build src/App.vbproj -nologo -v q
+dotnet build "$SITE/App.vbproj" -nologo -v q
 [ -f "$SITE/App_Data/ClientContactType.db" ] || sqlite3 "$SITE/App_Data/ClientContactType.db" < "$SITE/App_Data/ClientContactType.sql"
 RUN=$(mktemp -d)
 cat > "$RUN/nginx.conf" <<CONF

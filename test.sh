@@ -1,12 +1,11 @@
 #!/bin/sh
-# Builds the site, serves two scratch copies of it on loopback ports (the second without
-# permissions), runs the tests against them and stops them.
+# Serves two scratch copies (each built by start.sh) of the site on loopback ports (the second
+# without permissions), runs the tests against them and stops them.
 set -e
 cd "$(dirname "$0")"
-dotnet build src/App.vbproj -nologo -v q
 T=$(mktemp -d)
 cp -r src "$T/site"
-rm -f "$T"/site/App_Data/*.db
+rm -rf "$T"/site/bin "$T"/site/obj "$T"/site/App_Data/*.db
 cp -r "$T/site" "$T/denied"
 sed -i 's/key="Permissions" value="[^"]*"/key="Permissions" value=""/' "$T/denied/web.config"
 SITE=$T/site PORT=18080 ./start.sh > "$T/site.log" 2>&1 &
