@@ -575,8 +575,7 @@ Public Class ClientContactTypelist
 		' The "Content" template only installs __RenderContent as the render delegate. All list
 		' markup is written at render time.
 		Me.AddContentTemplate("Content", New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf Me.__BuildControlContent)))
-		Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
-		parser.AddParsedSubObject(New LiteralControl(vbCrLf))
+		CType(__ctrl, IParserAccessor).AddParsedSubObject(New LiteralControl(vbCrLf))
 	End Sub
 
 	<System.Diagnostics.DebuggerNonUserCode()> _
